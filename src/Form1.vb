@@ -24,10 +24,10 @@ Public Class Form1
     Dim temp1 As String
     Dim stringsta As String
     Dim temp2 As String
-    Dim wezy As String
+    Dim namefound As String
     Dim k As Long
     Dim temp As Long
-    Dim we As String
+    Dim shortname As String
 
     Private Function HexToDec(ByVal HexStr As String) As Double
         HexToDec = Val("&H" & HexStr)
@@ -180,15 +180,15 @@ Public Class Form1
                 Select Case c
                     Case "hlmt" 'hlmt - health and shield
                         inputfile.BaseStream.Seek(t + 8, SeekOrigin.Begin)
-                        Dim h
-                        h = inputfile.ReadInt32 - sizeofheader
+                        Dim metaoffset
+                        metaoffset = inputfile.ReadInt32 - sizeofheader
                         inputfile.BaseStream.Seek(t + 12, SeekOrigin.Begin)
-                        Dim hhhh As Object
-                        hhhh = inputfile.ReadInt32
+                        Dim metasize As Object
+                        metasize = inputfile.ReadInt32
                         ' metalocs and k are never reset between entries. The names table is
                         ' walked once, and the k-th nul-terminated name is kept only for the i-th
                         ' entry (when k = i).
-                        Do Until wezy = "yes"
+                        Do Until namefound = "yes"
                             inputfile.BaseStream.Seek(headerl + metalocs, SeekOrigin.Begin)
                             temp1 = inputfile.ReadChar ' read of string til the name ends ;)
 
@@ -196,8 +196,8 @@ Public Class Form1
                             If temp1 = stringsta Then 'if the temp1 is the string which = 00 then
                                 If i = k Then
                                     List1.Items.Add(temp2) 'add the found tagname to list1 box along with the tag id
-                                    List2.Items.Add(h)
-                                    wezy = "yes"
+                                    List2.Items.Add(metaoffset)
+                                    namefound = "yes"
                                 End If
                                 temp2 = ""
                                 k = k + 1
@@ -208,8 +208,8 @@ Public Class Form1
 
                 i = i + 1
                 ' This resets the flag so the next hlmt entry runs the Do loop again. At the first
-                ' entry wezy is still Nothing, which also enters the loop.
-                wezy = "no"
+                ' entry namefound is still Nothing, which also enters the loop.
+                namefound = "no"
             Next
 
             inputfile.BaseStream.Close()
@@ -217,20 +217,20 @@ Public Class Form1
             For m As Int64 = 0 To List1.Items.Count - 1
                 ' Only the text after the last backslash is shown. The order must stay the same as
                 ' List1 so the indexes line up.
-                we = Microsoft.VisualBasic.Right(List1.Items(m), Microsoft.VisualBasic.Len(List1.Items(m)) - Microsoft.VisualBasic.InStrRev(List1.Items(m), "\"))
-                ComboBox1.Items.Add(we)
+                shortname = Microsoft.VisualBasic.Right(List1.Items(m), Microsoft.VisualBasic.Len(List1.Items(m)) - Microsoft.VisualBasic.InStrRev(List1.Items(m), "\"))
+                ComboBox1.Items.Add(shortname)
             Next
             MsgBox("Map opened :)", MsgBoxStyle.OkOnly, "Opened :)")
         End If
     End Sub
 
     Private Sub LocateToolStripMenuItem1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles LocateToolStripMenuItem1.Click
-        Dim o As String = InputBox("Wat are we looking for???", "Find")
+        Dim searchtext As String = InputBox("Wat are we looking for???", "Find")
         Dim i As Long
-        ' The loop does not stop at a match, so the last item containing o is selected. InStr
-        ' compares case-sensitively, and an empty o matches every non-empty item.
+        ' The loop does not stop at a match, so the last item containing searchtext is selected.
+        ' InStr compares case-sensitively, and an empty searchtext matches every non-empty item.
         For i = 0 To Me.ComboBox1.Items.Count - 1
-            If InStr(Me.ComboBox1.Items.Item(i), o) Then
+            If InStr(Me.ComboBox1.Items.Item(i), searchtext) Then
                 ComboBox1.SelectedItem = ComboBox1.Items.Item(i)
             End If
         Next
@@ -254,13 +254,13 @@ Public Class Form1
         Dim outputfile As BinaryWriter
         outputfile = New BinaryWriter(New FileStream(Ofd1.FileName, FileMode.Open, FileAccess.Write, FileShare.ReadWrite))
 
-        Dim hy As Integer = 0
+        Dim invulnerable As Integer = 0
         outputfile.BaseStream.Seek(find + 96, SeekOrigin.Begin)
-        If RadioButton1.Checked = True Then hy = 0
-        If RadioButton2.Checked = True Then hy = 1
+        If RadioButton1.Checked = True Then invulnerable = 0
+        If RadioButton2.Checked = True Then invulnerable = 1
         ' As an Integer, this literal is -65535, which is written as the bytes 01 00 FF FF.
-        If RadioButton3.Checked = True Then hy = &HFFFF0001
-        outputfile.Write(hy)
+        If RadioButton3.Checked = True Then invulnerable = &HFFFF0001
+        outputfile.Write(invulnerable)
         ' The writer must be closed first so the new value is flushed to disk before resignmap
         ' reads the file and computes the signature.
         outputfile.BaseStream.Close()
